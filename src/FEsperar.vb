@@ -11,6 +11,7 @@ Public Class FEsperar
         ' shown.
         Me.Location = pos
         Me.Text = texto
+        Me.texto = texto
         Me.lab_esperar.Text = texto
     End Sub
     Private Sub FEsperar_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -25,7 +25,7 @@ Partial Public Class F_InscripcionIrregulares
   ''' </summary>
   Private Const ANCHO_COLUMNA As Short = 310
   Private Const ANCHO_RENGLON As Short = 180
-  Private Const MAX_MATERIAS As Short = 18
+  Friend Const MAX_MATERIAS As Short = 18
 
   Dim DS_Inscritos As DataSet = Nothing
   Private DS_DatosInscripcion As DataSet
@@ -195,7 +195,7 @@ Partial Public Class F_InscripcionIrregulares
                               list_colores = Genera_colores_materias(list_colores)
                               lpreinscritas_lv = Crear_lpreinscritas(DS_GruposInscribir.Tables(4), DS_DatosInscripcion.Tables(6), lpreinscritas_lv, list_colores, lpreinscritas_mapa)
 
-                              bnd_cupos_suficientes = Ajustar_Numero_PanelesxGrupos_inicial(lista_gruposxnivel, True, DS_DatosInscripcion.Tables(5), lgrupos, cont_paquetes, cont_niveles, DT_Inscripciones, DS_DatosInscripcion.Tables(6), lpreinscritas_lv)
+                              bnd_cupos_suficientes = Ajustar_Numero_PanelesxGrupos_inicial(lista_gruposxnivel, True, DS_DatosInscripcion.Tables(5), cont_niveles, cont_paquetes, lgrupos, DT_Inscripciones, DS_DatosInscripcion.Tables(6), lpreinscritas_lv)
                               ' Only a False result opens the pre-registration and timetable
                               ' dialogs. True leaves just the panels.
                               If bnd_cupos_suficientes = False Then
@@ -359,8 +359,8 @@ Partial Public Class F_InscripcionIrregulares
             ' The add order sets the Controls indexes: header row 0, ListView 1, action row 2. The
             ' lookup above reads Controls.Item(1) as the ListView, so keep this order.
             tabla_panel_grupo.Controls.Add(tabla_botones, 0, 0)
-            tabla_panel_grupo.Controls.Add(Crea_ListView(grupo.clave_materia & "_" & grupo.clave_grupo & "_" & grupo.rpe_profesor & "_" & grupo.nivel.ToString, dt, grupo), 1, 0)
-            tabla_panel_grupo.Controls.Add(tabla_titulo, 1, 2)
+            tabla_panel_grupo.Controls.Add(Crea_ListView(grupo.clave_materia & "_" & grupo.clave_grupo & "_" & grupo.rpe_profesor & "_" & grupo.nivel.ToString, dt, grupo), 0, 1)
+            tabla_panel_grupo.Controls.Add(tabla_titulo, 0, 2)
             panel.Controls.Add(tabla_panel_grupo, p, nrenglon)
           End Try
         End If
@@ -447,6 +447,253 @@ Partial Public Class F_InscripcionIrregulares
   End Function
 
 #End Region
+
+#End Region
+
+#Region "Datos del Alumno"
+
+  Private Sub Muestra_Datos_Alumno(ByVal renglon As DataRow)
+
+    lab_clave_unica.Text = renglon("clave_unica").ToString
+    lab_alumno.Text = renglon("nombre").ToString
+    lab_generacion.Text = renglon("generacion").ToString
+    lab_plan_estudios.Text = renglon("plan_estudios").ToString
+    lab_carrera.Text = renglon("carrera").ToString
+
+  End Sub
+
+  ''' <summary>
+  ''' El tipo de cupo del ciclo; sin renglón del ciclo se queda el cupo activo.
+  ''' </summary>
+  Private Function Asigna_Cupo_Activo() As CUPOS
+
+    Dim dt_ciclos As DataTable = DS_DatosInscripcion.Tables(TABLAS_INSCRIP.CICLOS_ESC)
+    If dt_ciclos.Rows.Count <= 0 Then
+      Return cupo_activo
+    End If
+    Return CType(CInt(dt_ciclos.Rows(0)("tipo_cupo")), CUPOS)
+
+  End Function
+
+#End Region
+
+#Region "Paneles de Paquetes"
+
+  ''' <summary>
+  ''' El panel exterior, bajo los GroupBox: un renglón por nivel y una columna por número de paquete.
+  ''' </summary>
+  Private Function Inicializa_Panel(ByVal cont_niveles As ArrayList, ByVal cont_paquetes As Short) As TableLayoutPanel
+
+    Dim tabla As TableLayoutPanel = Crea_TableLayoutPanel("panel", cont_paquetes + 1, cont_niveles.Count, 0, 0, New Point(GroupBox2.Left, GroupBox2.Bottom + 10))
+    tabla.AutoSize = True
+    Me.Controls.Add(tabla)
+    Return tabla
+
+  End Function
+
+  Private Function Crea_ListView(ByVal nombre As String, ByVal dt As DataTable, ByVal grupo As GRUPOS) As ListView
+
+    Dim lista As New ListView
+    lista.Name = nombre
+    lista.View = View.Details
+    lista.CheckBoxes = True
+    lista.FullRowSelect = True
+    lista.Dock = DockStyle.Fill
+    lista.Columns.Add("Materia", 100)
+    lista.Columns.Add("Grupo", 45)
+    lista.Columns.Add("Profesor", 80)
+    lista.Columns.Add("Días", 40)
+    lista.Columns.Add("Horas", 45)
+    AddHandler lista.ItemChecked, AddressOf Marca_Grupo
+    Return Crea_ListViewItem(grupo, lista)
+
+  End Function
+
+  Private Function Crea_ListViewItem(ByVal grupo As GRUPOS, ByVal lista As ListView) As ListView
+
+    lista.Items.Add(Crea_Item_Grupo(grupo, Color_Estado(grupo)))
+    Return lista
+
+  End Function
+
+  ''' <summary>
+  ''' color_inscrito si el alumno tiene el grupo; si no, blanco.
+  ''' </summary>
+  Private Function Color_Estado(ByVal grupo As GRUPOS) As Color
+
+    For Each renglon As DataRow In DT_Inscripciones.Rows
+      If renglon("clave_materia") = grupo.clave_materia AndAlso renglon("clave_grupo") = grupo.clave_grupo Then
+        Return color_inscrito
+      End If
+    Next
+    Return Color.White
+
+  End Function
+
+  Private Function Color_Materia(ByVal clave As String) As Color
+
+    For Each item As ListViewItem In lpreinscritas_lv
+      If item.Text = clave Then
+        Return item.BackColor
+      End If
+    Next
+    Return Color.White
+
+  End Function
+
+  ''' <summary>
+  ''' El control del paquete con ese prefijo: comparte el sufijo del nombre del control dado.
+  ''' </summary>
+  Private Function Regresa_Control_Paquete(ByVal prefijo As String, ByVal control As Control) As Control
+
+    Return panel.Controls.Find(prefijo & control.Name.Substring(control.Name.IndexOf("_") + 1), True)(0)
+
+  End Function
+
+  ''' <summary>
+  ''' Los renglones del horario de esos grupos, cada uno en el color de su materia.
+  ''' </summary>
+  Private Function Crea_Mapa(ByVal grupos As List(Of GRUPOS)) As ArrayList
+
+    Dim mapa As New ArrayList
+    For Each grupo As GRUPOS In grupos
+      mapa.Add(Crea_Item_Grupo(grupo, Color_Materia(grupo.clave_materia)))
+    Next
+    Return mapa
+
+  End Function
+
+  ''' <summary>
+  ''' Vuelve a leer las inscripciones del alumno y regresa sus grupos.
+  ''' </summary>
+  Private Function Regresa_Grupos_Inscritos() As List(Of GRUPOS)
+
+    Dim grupos As New List(Of GRUPOS)
+    DT_Inscripciones = Consulta_InscripcionesxClaveUnica_BD(clave_unica, ciclo_inscripcion, periodo_inscripcion, True, sqlconexion, DT_Inscripciones, plan, clave_carrera, lab_generacion.Text)
+    For Each renglon As DataRow In DT_Inscripciones.Rows
+      grupos.Add(Regresa_Grupo(renglon))
+    Next
+    Return grupos
+
+  End Function
+
+#End Region
+
+#Region "Diálogos"
+
+  Private Sub Mostrar_Dialogo_PreInscritas(ByVal lista As ArrayList)
+
+    obj_fpreinscritas = New FPreinscritas(lista)
+    obj_fpreinscritas.Show(Me)
+
+  End Sub
+
+  Private Sub Mostrar_Dialogo_Horario(ByVal lista_mapa As ArrayList, ByVal bnd_colores As Boolean, ByVal titulo As String, ByVal color_fondo As Color, ByVal bnd_mostrar As Boolean)
+
+    obj_fhorario = New FHorario(lista_mapa, bnd_colores, titulo, color_fondo)
+    If bnd_mostrar Then
+      obj_fhorario.Show(Me)
+    End If
+
+  End Sub
+
+#End Region
+
+#Region "Eventos de Paquetes"
+
+  Private Sub Click_Checkbox(ByVal sender As Object, ByVal e As MouseEventArgs)
+
+    For Each prefijo As String In New String() {"b_", "b3_", "b4_"}
+      Regresa_Control_Paquete(prefijo, sender).Visible = CType(sender, CheckBox).Checked
+    Next
+
+  End Sub
+
+  Private Sub Click_Boton_Horario(ByVal sender As Object, ByVal e As MouseEventArgs)
+
+    Dim grupos As New List(Of GRUPOS)
+    For Each item As ListViewItem In CType(Regresa_Control_Paquete("", sender), ListView).Items
+      grupos.Add(item.Tag)
+    Next
+    Mostrar_Dialogo_Horario(Crea_Mapa(grupos), True, "Horario Paquete No. " & grupos(0).paquete, Color.White, True)
+
+  End Sub
+
+  Private Sub Marca_Grupo(ByVal sender As Object, ByVal e As ItemCheckedEventArgs)
+
+    e.Item.BackColor = If(e.Item.Checked, color_seleccionado, Color_Estado(e.Item.Tag))
+
+  End Sub
+
+  Private Sub Click_Boton_Inscribir(ByVal sender As Object, ByVal e As MouseEventArgs)
+
+    Inscribe_Paquete(sender, False)
+
+  End Sub
+
+  Private Sub Click_Boton_Borrar(ByVal sender As Object, ByVal e As MouseEventArgs)
+
+    Inscribe_Paquete(sender, True)
+
+  End Sub
+
+  ''' <summary>
+  ''' Inscribe, o da de baja si eliminar, los grupos marcados del paquete del botón. No se inscribe
+  ''' un grupo empalmado con uno que el alumno tiene o que marcó antes en la misma vez.
+  ''' </summary>
+  Private Sub Inscribe_Paquete(ByVal boton As Control, ByVal eliminar As Boolean)
+
+    Dim ocupados As List(Of GRUPOS) = Regresa_Grupos_Inscritos()
+    Dim mensaje As String = ""
+    Dim esperar As New FEsperar(lab_esperar.Text, Me.Size, Me.Location)
+    esperar.Show()
+    esperar.Refresh()
+
+    For Each item As ListViewItem In CType(Regresa_Control_Paquete("", boton), ListView).CheckedItems
+      Dim grupo As GRUPOS = item.Tag
+      Dim inscripcion As New INSCRIPCION(grupo.clave_materia, grupo.clave_grupo, grupo.rpe_profesor, grupo.nivel, clave_carrera, grupo.nombre_materia, eliminar)
+      Dim resultado As String
+
+      If Not eliminar AndAlso ocupados.Exists(Function(otro) otro.clave_materia <> grupo.clave_materia AndAlso Esta_Empalmado(grupo, otro)) Then
+        item.BackColor = color_empalmado
+        resultado = "Empalmada con otra materia"
+      Else
+        Select Case Inscribe_Grupo_BD(inscripcion, clave_unica, ciclo_inscripcion, periodo_inscripcion, cupo_activo, sqlconexion)
+          Case EDO_CONSULTA_BD.CORRECTO
+            item.BackColor = If(eliminar, Color.White, color_inscrito)
+            resultado = If(eliminar, "Borrada", "Inscrita")
+          Case EDO_CONSULTA_BD.YA_INSCRITA
+            resultado = "Ya estaba inscrita"
+          Case EDO_CONSULTA_BD.NO_EXISTE
+            resultado = If(eliminar, "No estaba inscrita", "No existe el grupo")
+          Case EDO_CONSULTA_BD.CUPO_LLENO
+            item.BackColor = color_saturado
+            resultado = "Cupo lleno"
+          Case Else
+            resultado = "Ocurrió un ERROR en la base de datos"
+        End Select
+      End If
+      ocupados.Add(grupo)
+      mensaje &= inscripcion.materia & " (" & inscripcion.clave_grupo & "): " & resultado & vbCrLf
+    Next
+
+    Regresa_Grupos_Inscritos()
+    esperar.Close()
+    MessageBox.Show(mensaje, If(eliminar, "Borrar", "Inscribir"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+
+  End Sub
+
+  Private Sub b_inscritas_Click(ByVal sender As Object, ByVal e As EventArgs) Handles b_inscritas.Click
+
+    Mostrar_Dialogo_Horario(Crea_Mapa(Regresa_Grupos_Inscritos()), True, "Materias Inscritas", Color.White, True)
+
+  End Sub
+
+  Private Sub b_preinscritas_Click(ByVal sender As Object, ByVal e As EventArgs) Handles b_preinscritas.Click
+
+    Mostrar_Dialogo_PreInscritas(lpreinscritas_lv)
+
+  End Sub
 
 #End Region
 

@@ -1,0 +1,4 @@
+Public Class FComunes
+    Inherits System.Windows.Forms.Form
+
+End Class
