@@ -22,7 +22,7 @@ Public Class FHorario
             For Each dia As Char In grupo.dias
                 For hora As Short = Math.Floor(grupo.hora_inicio) To Math.Ceiling(grupo.hora_final) - 1
                     Dim celda As DataGridViewCell = Me.dgv_horario.Rows(hora - HORA_INICIAL).Cells(Funciones_Inscripciones_Irregulares.DIAS_SEMANA.IndexOf(dia) + 1)
-                    celda.Value = If(celda.Value Is Nothing, "", celda.Value & vbCrLf) & grupo.nombre_materia & " (" & grupo.clave_grupo & ")"
+                    celda.Value = If(celda.Value Is Nothing, "", celda.Value & " / ") & grupo.nombre_materia & " (" & grupo.clave_grupo & ")"
                     celda.Style.BackColor = If(bnd_colores, item.BackColor, color_fondo)
                 Next
             Next

@@ -7,7 +7,7 @@ Public Class FPreinscritas
     Public Sub New(ByVal lista As ArrayList)
         InitializeComponent()
         For Each item As ListViewItem In lista
-            Me.lv_preinscritas.Items.Add(CType(item.Clone(), ListViewItem))
+            Me.lv_preinscritas.Items.Add(New ListViewItem(New String() {item.Text, item.SubItems(1).Text})).BackColor = item.BackColor
         Next
     End Sub
 

@@ -27,6 +27,7 @@ Public Class PruebasCarga
         Dim preinscritas = Busca(Of ListView)(Abiertas(Of FPreinscritas)().Single(), "lv_preinscritas")
         Assert.Equal({"M101", "M102", "M103", "M201", "M202", "M203"}, preinscritas.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
         Assert.Equal(6, preinscritas.Items.Cast(Of ListViewItem)().Select(Function(i) i.BackColor).Distinct().Count())
+        Assert.Equal("ALGEBRA", preinscritas.Items(1).SubItems(1).Text)
 
         ' Lunes de 7 a 8: CALCULO I grupo 01, en el color de M101.
         Dim celda = Busca(Of DataGridView)(Abiertas(Of FHorario)().Single(), "dgv_horario").Rows(0).Cells(1)

@@ -30,7 +30,7 @@ Public Class PruebasPaquetes
         Dim celdas = Busca(Of DataGridView)(horario, "dgv_horario").Rows
         Assert.Equal("Horario Paquete No. 1", horario.Text)
         ' Lunes de 17 a 18 se enciman CALCULO II y FISICA; jueves de 16 a 17, ESTRUCTURAS DE DATOS.
-        Assert.Equal("CALCULO II (01)" & vbCrLf & "FISICA (01)", celdas(10).Cells(1).Value)
+        Assert.Equal("CALCULO II (01) / FISICA (01)", celdas(10).Cells(1).Value)
         Assert.Equal("ESTRUCTURAS DE DATOS (01)", celdas(9).Cells(4).Value)
         Assert.Equal(preinscritas.Items(4).BackColor, celdas(9).Cells(4).Style.BackColor)
         Assert.Null(celdas(0).Cells(1).Value)
