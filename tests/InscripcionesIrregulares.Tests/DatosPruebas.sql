@@ -22,3 +22,9 @@ INSERT INTO inscripciones (clave_unica, ciclo, periodo, clave_carrera, clave_mat
   ('900005', '2011-2012', 'S2', '005', 'M102', '01', 1002, 1),
   ('900008', '2011-2012', 'S2', '005', 'M202', '02', 1002, 2),
   ('186449', '2012-2013', 'S2', '005', 'M101', '01', 1001, 1);
+
+-- 900009: la base de datos rechaza sus inscripciones (disparador de SQLite, solo en el sustituto).
+INSERT INTO alumnos (clave_unica, nombre, clave_carrera, plan_estudios, generacion) VALUES ('900009', 'ALUMNO RECHAZADO', '005', 2007, '2008');
+INSERT INTO preinscripciones (clave_unica, ciclo, periodo, clave_materia) VALUES ('900009', '2011-2012', 'S2', 'M101');
+CREATE TRIGGER rechaza_900009 BEFORE INSERT ON inscripciones WHEN NEW.clave_unica = '900009'
+BEGIN SELECT RAISE(ABORT, 'inscripcion rechazada'); END;

@@ -103,4 +103,15 @@ Public Class PruebasInscripcion
         Assert.Equal(1, Inscritas("900001", "M102"))
     End Sub
 
+    <Fact>
+    Public Sub Un_error_de_la_base_de_datos_se_informa_y_no_inscribe()
+        Dim ventana = Abre("900009")
+
+        Dim lista = Presiona(ventana, "b_", "M101_01_1001_1", "CALCULO I")
+
+        Assert.Equal({"CALCULO I (01): Ocurrió un ERROR en la base de datos" & vbCrLf}, Mensajes)
+        Assert.Equal(0, Inscritas("900009", "M101"))
+        Assert.Equal(Color_Leyenda(ventana, "lab_marcadas"), lista.Items(0).BackColor)
+    End Sub
+
 End Class
