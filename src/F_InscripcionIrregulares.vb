@@ -643,11 +643,11 @@ Partial Public Class F_InscripcionIrregulares
   ''' </summary>
   Private Sub Inscribe_Paquete(ByVal boton As Control, ByVal eliminar As Boolean)
 
-    Dim ocupados As List(Of GRUPOS) = Regresa_Grupos_Inscritos()
     Dim mensaje As String = ""
     Dim esperar As New FEsperar(lab_esperar.Text, Me.Size, Me.Location)
     esperar.Show()
     esperar.Refresh()
+    Dim ocupados As List(Of GRUPOS) = Regresa_Grupos_Inscritos()
 
     For Each item As ListViewItem In CType(Regresa_Control_Paquete("", boton), ListView).CheckedItems
       Dim grupo As GRUPOS = item.Tag
