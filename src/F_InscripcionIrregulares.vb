@@ -499,10 +499,10 @@ Partial Public Class F_InscripcionIrregulares
     lista.CheckBoxes = True
     lista.FullRowSelect = True
     lista.Dock = DockStyle.Fill
-    lista.Columns.Add("Materia", 100)
-    lista.Columns.Add("Grupo", 45)
+    lista.Columns.Add("Materia", 95)
+    lista.Columns.Add("Grupo", 40)
     lista.Columns.Add("Profesor", 80)
-    lista.Columns.Add("Días", 40)
+    lista.Columns.Add("Días", 35)
     lista.Columns.Add("Horas", 45)
     AddHandler lista.ItemChecked, AddressOf Marca_Grupo
     Return Crea_ListViewItem(grupo, lista)
