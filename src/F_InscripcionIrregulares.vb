@@ -51,7 +51,7 @@ Partial Public Class F_InscripcionIrregulares
   Private obj_fhorario As FHorario
   Private obj_comunes As FComunes
 
-  Private lpreinscritas_lv As ArrayList
+  Private lpreinscritas_lv As New ArrayList
   Private lpreinscritas_mapa As ArrayList
   Private DS_GruposInscribir As DataSet
   Private DT_Inscripciones As DataTable
@@ -570,6 +570,8 @@ Partial Public Class F_InscripcionIrregulares
 
     Dim grupos As New List(Of GRUPOS)
     DT_Inscripciones = Consulta_InscripcionesxClaveUnica_BD(clave_unica, ciclo_inscripcion, periodo_inscripcion, True, sqlconexion, DT_Inscripciones, plan, clave_carrera, lab_generacion.Text)
+    ' Sin conexión desde el arranque no hay tabla que leer: el horario sale vacío.
+    If DT_Inscripciones Is Nothing Then Return grupos
     For Each renglon As DataRow In DT_Inscripciones.Rows
       grupos.Add(Regresa_Grupo(renglon))
     Next

@@ -38,10 +38,16 @@ Public Class PruebasCarga
     <Fact>
     Public Sub Un_alumno_desconocido_o_una_consulta_fallida_dan_el_mensaje_de_error()
         Dim ventana = Abre("999999")
-        Abre("900001", cadena:="Data Source=127.0.0.1,1;Connect Timeout=2;User ID=x;Password=x")
+        Dim sin_conexion = Abre("900001", cadena:="Data Source=127.0.0.1,1;Connect Timeout=2;User ID=x;Password=x")
 
         Assert.Equal({"Ocurrió un ERROR al consultar los datos del Alumno", "Ocurrió un ERROR al consultar los datos del Alumno"}, Mensajes)
         Assert.Null(Busca(Of TableLayoutPanel)(ventana, "panel"))
+
+        ' Los botones de Mostrar Materias abren sus diálogos vacíos, sin tirar el programa.
+        Busca(Of Button)(sin_conexion, "b_preinscritas").PerformClick()
+        Busca(Of Button)(sin_conexion, "b_inscritas").PerformClick()
+        Assert.Empty(Busca(Of ListView)(Abiertas(Of FPreinscritas)().Single(), "lv_preinscritas").Items)
+        Assert.Equal("Materias Inscritas", Abiertas(Of FHorario)().Single().Text)
     End Sub
 
     <Fact>
