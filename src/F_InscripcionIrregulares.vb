@@ -139,7 +139,7 @@ Partial Public Class F_InscripcionIrregulares
     Dim cont_paquetes As Short = 0
     Dim cont_niveles As New ArrayList
 
-    ' INTERMEDIO remains the active quota unless table 6 has rows and Asigna_Cupo_Activo replaces
+    ' INTERMEDIO remains the active quota unless the PREINSCR table has rows and Asigna_Cupo_Activo replaces
     ' it.
     cupo_activo = CUPOS.INTERMEDIO
     Dim bnd_cupos_suficientes As Boolean = True
@@ -165,25 +165,25 @@ Partial Public Class F_InscripcionIrregulares
 
         ' Every failed check shows a message and leaves the form open with no group panels.
         If Not DS_GruposInscribir Is Nothing Then
-          If Not DS_GruposInscribir.Tables.Item(0) Is Nothing Then
-            If Not DS_GruposInscribir.Tables.Item(0).Rows.Count <= 0 Then
+          If Not DS_GruposInscribir.Tables.Item(TABLAS_INSCRIP.MATERIAS) Is Nothing Then
+            If Not DS_GruposInscribir.Tables.Item(TABLAS_INSCRIP.MATERIAS).Rows.Count <= 0 Then
 
               If Not DS_DatosInscripcion Is Nothing Then
                 ' DataTableCollection.Item with an index at or past Count throws
                 ' IndexOutOfRangeException rather than returning Nothing. DS_DatosInscripcion must
                 ' therefore hold at least seven tables, and DS_GruposInscribir at least five for
-                ' Tables(4) below.
-                If Not DS_DatosInscripcion.Tables.Item(6) Is Nothing Then
-                  ' An empty table 6 is reported as no pre-registered subjects.
-                  If Not DS_DatosInscripcion.Tables.Item(6).Rows.Count <= 0 Then
+                ' GPOS_TALLER below.
+                If Not DS_DatosInscripcion.Tables.Item(TABLAS_INSCRIP.PREINSCR) Is Nothing Then
+                  ' An empty PREINSCR table is reported as no pre-registered subjects.
+                  If Not DS_DatosInscripcion.Tables.Item(TABLAS_INSCRIP.PREINSCR).Rows.Count <= 0 Then
 
                     cupo_activo = Asigna_Cupo_Activo()
                     If Not DS_DatosInscripcion Is Nothing Then
-                      If Not DS_DatosInscripcion.Tables.Item(4) Is Nothing Then
-                        ' An empty table 4 is reported as no packages, and nothing is laid out.
-                        If Not DS_DatosInscripcion.Tables.Item(4).Rows.Count <= 0 Then
+                      If Not DS_DatosInscripcion.Tables.Item(TABLAS_INSCRIP.GPOS_TALLER) Is Nothing Then
+                        ' An empty GPOS_TALLER table is reported as no packages, and nothing is laid out.
+                        If Not DS_DatosInscripcion.Tables.Item(TABLAS_INSCRIP.GPOS_TALLER).Rows.Count <= 0 Then
 
-                          lista_gruposxnivel = Regresa_Lista_Grupos_xNivel(DS_DatosInscripcion.Tables(4), DS_DatosInscripcion.Tables(6), lgrupos, cont_paquetes, cont_niveles)
+                          lista_gruposxnivel = Regresa_Lista_Grupos_xNivel(DS_DatosInscripcion.Tables(TABLAS_INSCRIP.GPOS_TALLER), DS_DatosInscripcion.Tables(TABLAS_INSCRIP.PREINSCR), lgrupos, cont_paquetes, cont_niveles)
                           ' DT_Inscripciones is passed in and replaced by the result. On first
                           ' load it is Nothing.
                           DT_Inscripciones = Consulta_InscripcionesxClaveUnica_BD(clave_unica, ciclo_inscripcion, periodo_inscripcion, bnd_Actualizar_Grupo, sqlconexion, DT_Inscripciones, plan, clave_carrera, lab_generacion.Text)
@@ -193,9 +193,9 @@ Partial Public Class F_InscripcionIrregulares
                               ' list_colores is Nothing on first load and is replaced by the
                               ' result.
                               list_colores = Genera_colores_materias(list_colores)
-                              lpreinscritas_lv = Crear_lpreinscritas(DS_GruposInscribir.Tables(4), DS_DatosInscripcion.Tables(6), lpreinscritas_lv, list_colores, lpreinscritas_mapa)
+                              lpreinscritas_lv = Crear_lpreinscritas(DS_GruposInscribir.Tables(TABLAS_INSCRIP.GPOS_TALLER), DS_DatosInscripcion.Tables(TABLAS_INSCRIP.PREINSCR), lpreinscritas_lv, list_colores, lpreinscritas_mapa)
 
-                              bnd_cupos_suficientes = Ajustar_Numero_PanelesxGrupos_inicial(lista_gruposxnivel, True, DS_DatosInscripcion.Tables(5), cont_niveles, cont_paquetes, lgrupos, DT_Inscripciones, DS_DatosInscripcion.Tables(6), lpreinscritas_lv)
+                              bnd_cupos_suficientes = Ajustar_Numero_PanelesxGrupos_inicial(lista_gruposxnivel, True, DS_DatosInscripcion.Tables(TABLAS_INSCRIP.NO_PAQUETES), cont_niveles, cont_paquetes, lgrupos, DT_Inscripciones, DS_DatosInscripcion.Tables(TABLAS_INSCRIP.PREINSCR), lpreinscritas_lv)
                               ' Only a False result opens the pre-registration and timetable
                               ' dialogs. True leaves just the panels.
                               If bnd_cupos_suficientes = False Then

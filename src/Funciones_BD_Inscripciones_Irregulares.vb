@@ -54,7 +54,7 @@ Module Funciones_BD_Inscripciones_Irregulares
   End Function
 
   ''' <summary>
-  ''' Las tablas MATERIAS a GPOS_TALLER de los grupos que se ofrecen; la tabla 4 trae sus días y horas.
+  ''' Las tablas MATERIAS a GPOS_TALLER de los grupos que se ofrecen; la tabla GPOS_TALLER trae sus días y horas.
   ''' </summary>
   Public Function Regresa_GruposxHoraxDia_BD(ByVal ciclo As String, ByVal periodo As String, ByVal clave_carrera As String, ByVal bnd_alumno As Boolean, _
                                              ByVal plan As Short, ByVal generacion As String) As DataSet
