@@ -147,7 +147,7 @@ Partial Public Class F_InscripcionIrregulares
 
     ' The connection is not opened here. The same object goes to the student query and the
     ' enrollment query.
-    sqlconexion = New SqlConnection(My.Settings.Quavenor.ToString)
+    sqlconexion = New SqlConnection(My.Settings.Quavenor)
     DT_Alumno = Consulta_Alumno_BD(clave_unica, sqlconexion)
 
     'SE MUESTRA LA INFORMACIÓN DEL ALUMNO
@@ -278,9 +278,9 @@ Partial Public Class F_InscripcionIrregulares
                                                          ByVal DT_MateriasPreInscritas As DataTable, ByVal lpreinscritas_lv As ArrayList) As Boolean
 
     Dim bnd_cupos_suficientes As Boolean
-    Dim p As Short = 0%
+    Dim p As Short = 0
     Dim nrenglon As Short = 0
-    Dim nnpanel As Short = 2% 'Numero de Paneles que caben en el Formulario
+    Dim nnpanel As Short = 2 'Numero de Paneles que caben en el Formulario
     Dim nrc As Short = -1
     Dim num_nrc As Short = 0
     Dim grupo As GRUPOS = Nothing
@@ -324,10 +324,10 @@ Partial Public Class F_InscripcionIrregulares
             ' An empty cell returns Nothing, so reading Name throws and the Catch builds the
             ' group's panel. This is the normal path for the first group of each cell, not an
             ' error; an existing panel only gets another list item.
-            If CType(new_control, TableLayoutPanel).Name <> "" Then
+            If new_control.Name <> "" Then
               ' The cell's panel is found again by its Name in panel.Controls, so each group panel
               ' name must be unique.
-              Dim ll As ListView = CType(CType(panel.Controls(CType(new_control, TableLayoutPanel).Name), TableLayoutPanel).Controls.Item(1), ListView)
+              Dim ll As ListView = panel.Controls(new_control.Name).Controls.Item(1)
 
               ll = Crea_ListViewItem(grupo, ll)
             End If
@@ -394,7 +394,7 @@ Partial Public Class F_InscripcionIrregulares
       End If
       ' Only "borrar", "inscribir" and "horario" get a handler. Any other name leaves the button
       ' without one.
-      If nombre_evento.ToString <> "" Then
+      If nombre_evento <> "" Then
         If nombre_evento = "borrar" Then
           ' Handlers are attached to MouseClick, so they run on mouse clicks only, not on keyboard
           ' activation of the button.
