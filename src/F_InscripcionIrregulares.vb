@@ -134,7 +134,6 @@ Partial Public Class F_InscripcionIrregulares
     lab_marcadas.BackColor = color_seleccionado
     lab_marcadas.Refresh()
 
-    Dim mensaje As String = ""
     Dim lgrupos As New ArrayList
     Dim cont_paquetes As Short = 0
     Dim cont_niveles As New ArrayList
@@ -280,21 +279,13 @@ Partial Public Class F_InscripcionIrregulares
     Dim bnd_cupos_suficientes As Boolean
     Dim p As Short = 0
     Dim nrenglon As Short = 0
-    Dim nnpanel As Short = 2 'Numero de Paneles que caben en el Formulario
-    Dim nrc As Short = -1
-    Dim num_nrc As Short = 0
     Dim grupo As GRUPOS = Nothing
     Dim dt As DataTable = Nothing
     Dim new_control As Control
-    Dim cont_preinscritas As Short = 0
     Dim tabla_panel_grupo As TableLayoutPanel = Nothing
     Dim tabla_titulo As TableLayoutPanel = Nothing
     Dim tabla_botones As TableLayoutPanel = Nothing
-    Dim boton_horario As Button = Nothing
-    Dim chbox_habilitado As CheckBox = Nothing
-    Dim etq_titulo As Label = Nothing
     Dim style_col_rengl_panel_grupo As TableLayoutRowStyleCollection = Nothing
-    Dim style_col_col_panel_grupo As TableLayoutColumnStyleCollection = Nothing
 
     'Inicializamos el TableLayoutPanel "panel" 
 
