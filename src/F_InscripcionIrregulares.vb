@@ -120,7 +120,7 @@ Partial Public Class F_InscripcionIrregulares
 
 #Region "Métodos Cargar Formulario"
 
-  Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+  Private Sub F_InscripcionIrregulares_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
     ' The legend takes its colours from these fields, so change the field rather than the label.
     lab_inscrita.BackColor = color_inscrito
@@ -379,7 +379,7 @@ Partial Public Class F_InscripcionIrregulares
       End If
       table.Controls.Add(etq_titulo, pos_col, pos_ren)
     ElseIf tipo_control = "b" Then
-      Dim boton_horario = Crea_Boton(New Button, nombre, texto, pad, visible, tam)
+      Dim boton = Crea_Boton(New Button, nombre, texto, pad, visible, tam)
       If style_column Then
         style_col_col_botones = Crea_ColumnStyle(table.ColumnStyles, pos_col, tam_style)
       End If
@@ -389,14 +389,14 @@ Partial Public Class F_InscripcionIrregulares
         If nombre_evento = "borrar" Then
           ' Handlers are attached to MouseClick, so they run on mouse clicks only, not on keyboard
           ' activation of the button.
-          AddHandler boton_horario.MouseClick, AddressOf Click_Boton_Borrar
+          AddHandler boton.MouseClick, AddressOf Click_Boton_Borrar
         ElseIf nombre_evento = "inscribir" Then
-          AddHandler boton_horario.MouseClick, AddressOf Click_Boton_Inscribir
+          AddHandler boton.MouseClick, AddressOf Click_Boton_Inscribir
         ElseIf nombre_evento = "horario" Then
-          AddHandler boton_horario.MouseClick, AddressOf Click_Boton_Horario
+          AddHandler boton.MouseClick, AddressOf Click_Boton_Horario
         End If
       End If
-      table.Controls.Add(boton_horario, pos_col, pos_ren)
+      table.Controls.Add(boton, pos_col, pos_ren)
     ElseIf tipo_control = "c" Then
       ' For check boxes the visible, fill and size arguments are not used, and any non-empty event
       ' name wires Click_Checkbox.

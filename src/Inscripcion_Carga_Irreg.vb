@@ -153,7 +153,7 @@ Partial Public Class F_InscripcionIrregulares
         End Function
 
 
-        Private Function Regresa_Nombre_Profesor() As Short
+        Private Function Regresa_Nombre_Profesor() As String
             Return nombre_profesor
         End Function
 
